@@ -152,6 +152,7 @@ Public Module Defs
     ''' <summary>
     ''' Group values are the OR of their members: Fill &amp;H7 = 1 Or 2 Or 4, Marker &amp;H3C0 =
     ''' &amp;H40 Or &amp;H80 Or &amp;H100 Or &amp;H200, Snap &amp;H3000 = &amp;H1000 Or &amp;H2000.
+    ''' Size_and_fill_style &amp;H303007 = Fill Or Snap Or MouseAction Or DisableControl.
     ''' ToolbarBackColor is not part of Marker.
     ''' </summary>
     Public Enum ChangeStyle
@@ -174,6 +175,8 @@ Public Module Defs
         MouseAction = &H100000
         DisableControl = &H200000
         ShowToolbox = &H400000
+
+        Size_and_fill_style = &H303007
 
     End Enum
 End Module

@@ -65,6 +65,17 @@ Public Class SizeCtl
 
     Private marker_ison As Boolean 'verhindern, dass der marker mehr als einmal angehaengt wird
 
+    ''' <summary>
+    ''' Starts from the default style and takes over only the fields flagged in the given style's
+    ''' Change mask.
+    ''' </summary>
+    Friend Sub New(ByVal xrefcontrol As Control, ByVal xstyle As Defs.StyleSettings, ByVal xmyparent As Sizers)
+        refcontrol = xrefcontrol
+        myparent = xmyparent
+        xmystyle = New Defs.StyleSettings(True)
+        RefreshStyle(xstyle)
+    End Sub
+
     Friend Sub ShowHideMarker()
         If marker_ison = False Then
             visible = True
@@ -160,6 +171,8 @@ Public Class SizeCtl
             If xmytoolbox.Picture.Length - 1 = 0 Then
 
             End If
+            ' The kept toolbox brings back its height, which a toolbox switched off had set to 0.
+            mytoolbarsize = xmytoolbox.ToolbarSize
         Catch ex As Exception
             Dim mytoolbox As New Toolbox
 

@@ -87,7 +87,7 @@ Public Class Sizers
     Public Property [Style](ByVal SizeableControl As Control) As StyleSettings
         Get
             Try
-                Dim mystyle As StyleSettings = CType(m_controls(SizeableControl.Name).xmystyle, StyleSettings)
+                Dim mystyle As StyleSettings = CType(m_controls(SizeableControl.Name).Style, StyleSettings)
                 Return mystyle
             Catch ex As Exception
                 ' StyleSettings is a structure, so this yields an all-zero value, not a null
@@ -98,7 +98,7 @@ Public Class Sizers
         Set(ByVal Value As StyleSettings)
             'klasse für jedes control speichert style
             'muss über objekt-methode geschehen
-            m_controls(SizeableControl.Name).xmystyle = Value
+            m_controls(SizeableControl.Name).Style = Value
             'aktuelle config
             'der auch für bereits angezeigte marker greift
             m_controls(SizeableControl.Name).RefreshStyle(Value)

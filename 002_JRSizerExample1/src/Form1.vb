@@ -29,7 +29,7 @@ Public Class Form1
         End If
         'add all controls to the active sizer
         For Each lctrl As Control In Me.Controls
-            If lctrl.Parent.Name = "GroupBox3" Then Continue For
+            If lctrl.Name = "GroupBox3" Then Continue For
             'set custom styles to usercontrol using stylesettings variable
             Dim _ss As Defs.StyleSettings
             _ss.FillStyle = HatchStyle.Shingle 'set hatchstyle to sizeable control
@@ -91,7 +91,7 @@ Public Class Form1
         ' before Form1_Load has registered any control. ActiveSizer is not Nothing then, because
         ' field initializers run before the constructor body.
         Dim _ss As Defs.StyleSettings
-        _ss.Change = Defs.ChangeStyle.ToolBox
+        _ss.Change = Defs.ChangeStyle.ShowToolbox
         _ss.ShowToolbox = CheckBox2.Checked
         If onlycheckbox1.Checked = True Then
             ActiveSizer.RefreshStyle(_ss, Me.CheckBox1)
@@ -153,7 +153,7 @@ Public Class Form1
             Exit Sub
         End If
         Dim _ss As Defs.StyleSettings
-        _ss.Change = Defs.ChangeStyle.MarkerWith
+        _ss.Change = Defs.ChangeStyle.Markersize
         _ss.MarkerSize = markerwidth.Text
         If onlycheckbox1.Checked = True Then
             ActiveSizer.RefreshStyle(_ss, Me.CheckBox1)
