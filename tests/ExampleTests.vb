@@ -11,7 +11,7 @@ Public Class ExampleTests
     Private f As Form1
 
     Private Sub Start()
-        ' Made before Form1's own Sizers, so it reads the registry that Form1 fills.
+        ' Every Sizers shares one registry, so this one reads what Form1's own Sizers fills.
         reg = New Sizers
         f = New Form1
         f.Show()
@@ -59,9 +59,12 @@ Public Class ExampleTests
                    Click("Button1")
                    Assert.Equal(1, reg.SizeableControls.Count)
                    Assert.NotNull(reg.SizeableControls(Ctl("CheckBox1")))
+                   ' an empty snap box leaves that snap at the default
+                   Ctl("snapx").Text = ""
                    OnlyCheckBox1(False)
                    Click("Button1")
                    Assert.Equal(10, reg.SizeableControls.Count)
+                   Assert.Equal({10L, 1L}, {reg.Style(Ctl("Label1")).SnapX, reg.Style(Ctl("Label1")).SnapY})
                    OnlyCheckBox1(True)
                    Click("Button3")
                    Assert.Equal(9, reg.SizeableControls.Count)
@@ -83,6 +86,12 @@ Public Class ExampleTests
                    Click("Button4")
                    Assert.True(Marked("CheckBox1"))
                    Assert.False(Marked("Label1"))
+
+                   ' removing CheckBox1 takes its marker off; then there is nothing to invert
+                   Click("Button3")
+                   Assert.True(Ctl("CheckBox1").Enabled)
+                   Click("Button4")
+                   Assert.Null(reg.SizeableControls(Ctl("CheckBox1")))
                End Sub)
     End Sub
 
@@ -117,7 +126,7 @@ Public Class ExampleTests
                    Start()
                    Dim label1 As Control = Ctl("Label1")
                    Ctl("snapx").Text = "4"
-                   Ctl("snapy").Text = "6"
+                   Ctl("snapy").Text = "6px"
                    Ctl("markerwidth").Text = "7"
                    For Each text As String In {"", "-2"}
                        Ctl("snapx").Text = text

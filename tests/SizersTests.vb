@@ -41,6 +41,12 @@ Public Class SizersTests
                    s.RegControl(New Button With {.Name = "b1"})
                    Assert.Equal(2, s.SizeableControls.Count)
                    Assert.Same(first, s.SizeableControls(b1))
+
+                   ' a second instance keeps the first one's registrations
+                   Dim other As New Sizers
+                   Assert.Same(first, other.SizeableControls(b1))
+                   Ui.MouseDown(b1, MouseButtons.Right)
+                   Assert.True(first.Visible)
                End Sub)
     End Sub
 
@@ -63,6 +69,12 @@ Public Class SizersTests
                    Assert.False(s.SizeableControls(b1).Visible)
                    Assert.True(b1.Enabled)
                    Assert.DoesNotContain(frame, b1.Parent.Controls.Cast(Of Control)())
+
+                   ' a control narrower than the toolbar gets a frame as wide as the toolbar
+                   b1.Width = 40
+                   Ui.MouseDown(b1, MouseButtons.Right)
+                   Assert.Equal(72, Ui.Overlay(b1).Width)
+                   Assert.Equal(5, Ui.Items(Ui.Overlay(b1)).Length)
                End Sub)
     End Sub
 
@@ -198,14 +210,31 @@ Public Class SizersTests
                    s.RegControl(b1)
                    s.RegControl(t1)
                    s.RegControl(l1)
+                   s.SizeableControls(b1).Visible = True
                    Assert.True(s.UnRegcontrol(b1))
                    Assert.False(s.UnRegcontrol(b1))
                    Assert.Null(s.SizeableControls(b1))
                    Ui.MouseDown(b1, MouseButtons.Right)
                    Assert.True(b1.Enabled)
+                   Assert.DoesNotContain(b1.Parent.Controls.Cast(Of Control)(), Function(c) c.Name = "sizer")
 
+                   ' a control renamed since it was registered stops the loop
+                   l1.Name = "renamed"
+                   Assert.False(s.UnRegcontrol())
+                   Assert.Equal(1, s.SizeableControls.Count)
+                   l1.Name = "l1"
                    Assert.True(s.UnRegcontrol())
                    Assert.Equal(0, s.SizeableControls.Count)
+
+                   ' disposing an instance unregisters its own controls only
+                   Dim other As New Sizers
+                   other.RegControl(t1)
+                   s.RegControl(b1)
+                   s.Dispose()
+                   Assert.Null(s.SizeableControls(b1))
+                   Assert.NotNull(s.SizeableControls(t1))
+                   Ui.MouseDown(b1, MouseButtons.Right)
+                   Assert.True(b1.Enabled)
                End Sub)
     End Sub
 End Class

@@ -18,6 +18,8 @@ Module Ui
                                      Catch ex As Exception
                                          failure = ex
                                      End Try
+                                     ' The registry is shared by every Sizers: empty it for the next test.
+                                     Call New JRActiveSizer.Sizers().UnRegcontrol()
                                      closer.Dispose()
                                      For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                                          f.Dispose()

@@ -30,9 +30,10 @@ Public Class SizeCtl
                     CreateStandardToolbox()
                     xsizer = New sizer(Me)
                     ' The frame reaches MarkerSize beyond each side, e.g. MarkerSize 5 on a
-                    ' control at Left 100 and Width 80 gives Left 95 and Width 90.
+                    ' control at Left 100 and Width 80 gives Left 95 and Width 90, unless the
+                    ' sizer widened it to a wider toolbar.
                     xsizer.Left = CInt(refcontrol.Left - xmystyle.MarkerSize)
-                    xsizer.Width = CInt(refcontrol.Width + xmystyle.MarkerSize * 2)
+                    xsizer.Width = Math.Max(CInt(refcontrol.Width + xmystyle.MarkerSize * 2), xsizer.Width)
 
                     refcontrol.Parent.Controls.Add(xsizer)
                     'marker anzeigen
@@ -55,7 +56,7 @@ Public Class SizeCtl
                     HideToolbox()
 
                     refcontrol.Parent.Controls.Remove(xsizer)
-
+                    xsizer.Dispose()
                     xsizer = Nothing
                     marker_ison = False
                 End If
@@ -97,6 +98,8 @@ Public Class SizeCtl
     End Sub
 
     Public Sub Dispose() Implements System.IDisposable.Dispose
+        ' A shown marker is taken off and the control's Enabled state restored.
+        Visible = False
         Finalize()
 
         GC.SuppressFinalize(Me)
@@ -258,8 +261,9 @@ Public Class SizeCtl
     Private Sub HideToolbox()
         Dim i As Long
         Try
+            ' The kept items leave the frame before it is disposed, so they can be shown again.
             For i = 0 To xmytoolbox.Picture.Length - 1
-                refcontrol.Parent.Controls.Remove(xmytoolbox.Picture(i))
+                xsizer.Controls.Remove(xmytoolbox.Picture(i))
             Next
         Catch ex As Exception
         End Try

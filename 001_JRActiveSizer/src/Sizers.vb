@@ -17,11 +17,18 @@ Public Class Sizers
     Private mystyle As StyleSettings
 
     Public Sub New()
-        m_controls = New Collection()
+        If m_controls Is Nothing Then m_controls = New Collection()
         MsgBox("testversion")
     End Sub 
  
+    ''' <summary>
+    ''' Unregisters the controls that this instance registered; those of other instances stay.
+    ''' </summary>
     Public Sub Dispose() Implements System.IDisposable.Dispose
+        For i As Integer = m_controls.Count To 1 Step -1
+            Dim sizerobject As SizeCtl = CType(m_controls(i), SizeCtl)
+            If sizerobject.myparent Is Me Then UnRegcontrol(sizerobject.refcontrol)
+        Next
         Finalize()
 
         GC.SuppressFinalize(Me)
@@ -130,12 +137,12 @@ Public Class Sizers
         Dim mycontrol As SizeCtl
         Dim ret As Boolean = False
         Dim whilecondition As Boolean = True
-        ' Collection indexes start at 1; item 1 is removed until access fails, and True is
-        ' returned only when the collection ended empty.
+        ' Collection indexes start at 1; item 1 is removed until access or its removal fails,
+        ' and True is returned only when the collection ended empty.
         Do
             Try
                 mycontrol = CType(m_controls(1), SizeCtl)
-                UnRegcontrol(mycontrol.refcontrol)
+                If UnRegcontrol(mycontrol.refcontrol) = False Then Exit Do
             Catch ex As Exception
                 If m_controls.Count = 0 Then ret = True
                 whilecondition = False

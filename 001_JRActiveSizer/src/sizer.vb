@@ -327,7 +327,7 @@ Friend Class sizer
         Draw3DBorder(e.Graphics)
         d = New SolidBrush(myparent.xmystyle.ToolbarBackColor)
         If myparent.xmystyle.ShowToolbox Then
-            e.Graphics.FillRectangle(d, 0, 0, myparent.mytoolbarsize, myparent.xmystyle.MarkerSize)
+            e.Graphics.FillRectangle(d, 0, 0, Me.Width, myparent.mytoolbarsize)
         End If
         d.Dispose()
         c = New SolidBrush(myparent.xmystyle.MarkerFillColor)

@@ -37,9 +37,12 @@ Public Class Form1
             _ss.FillForeColor = Color.DarkGray 'make nice small forecolor
             _ss.MouseAction = MouseButtons.Middle Or MouseButtons.Left Or MouseButtons.Right 'resize with any of these mouse buttons
             _ss.DisableControl = True 'disable control
-            _ss.SnapX = snapx.Text 'set x snap in pixel
-            _ss.SnapY = snapy.Text 'set y snap in pixel
+            _ss.SnapX = Val(snapx.Text) 'set x snap in pixel
+            _ss.SnapY = Val(snapy.Text) 'set y snap in pixel
             _ss.Change = Defs.ChangeStyle.Size_and_fill_style 'write fillstyle,snaps,mouseaction and disable to control
+            'as in snapx_TextChanged, a snap box that holds no positive number leaves that snap as it is
+            If _ss.SnapX <= 0 Then _ss.Change = _ss.Change And Not Defs.ChangeStyle.SnapX
+            If _ss.SnapY <= 0 Then _ss.Change = _ss.Change And Not Defs.ChangeStyle.SnapY
             'register activesizer control
             ActiveSizer.RegControl(lctrl, _ss)
         Next
@@ -127,7 +130,7 @@ Public Class Form1
         End If
         Dim _ss As Defs.StyleSettings
         _ss.Change = Defs.ChangeStyle.SnapX
-        _ss.SnapX = snapx.Text
+        _ss.SnapX = Val(snapx.Text)
         If onlycheckbox1.Checked = True Then
             ActiveSizer.RefreshStyle(_ss, Me.CheckBox1)
         Else
@@ -140,7 +143,7 @@ Public Class Form1
         End If
         Dim _ss As Defs.StyleSettings
         _ss.Change = Defs.ChangeStyle.SnapY
-        _ss.SnapY = snapy.Text
+        _ss.SnapY = Val(snapy.Text)
         If onlycheckbox1.Checked = True Then
             ActiveSizer.RefreshStyle(_ss, Me.CheckBox1)
         Else
@@ -183,7 +186,8 @@ Public Class Form1
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         If onlycheckbox1.Checked Then
-            ActiveSizer.SizeableControls(Me.CheckBox1).Visible = Not ActiveSizer.SizeableControls(Me.CheckBox1).Visible
+            ' CheckBox1 has no marker to invert once it was removed from the list.
+            If ActiveSizer.SizeableControls(Me.CheckBox1) IsNot Nothing Then ActiveSizer.SizeableControls(Me.CheckBox1).Visible = Not ActiveSizer.SizeableControls(Me.CheckBox1).Visible
         Else
             'invert the marker visible state of each registered control
             Dim _sctrl As SizeCtl
