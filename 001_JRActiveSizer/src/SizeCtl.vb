@@ -290,7 +290,7 @@ Public Class SizeCtl
             ' One handler serves all items, so the sender is matched by the unique item name
             ' rather than by key.
             If sender.name = xmytoolbox.Picture(i).Name Then
-                myparent.xxa_xtoolbox(refcontrol, xmytoolbox.Key(i))
+                myparent.RaiseToolboxClicked(refcontrol, xmytoolbox.Key(i))
                 Exit For
             End If
         Next

@@ -204,15 +204,15 @@ Public Class Sizers
         Return ret
     End Function
 
-    Friend Sub xxa_xMoved(ByVal xcontrol As Control, ByVal newleft As Long, ByVal newtop As Long)
+    Friend Sub RaiseMoved(ByVal xcontrol As Control, ByVal newleft As Long, ByVal newtop As Long)
         RaiseEvent xMoved(xcontrol, newleft, newtop)
     End Sub
 
-    Friend Sub xxa_xResized(ByVal xcontrol As Control, ByVal newwidth As Long, ByVal newheight As Long, ByVal changepos As Boolean, ByVal newleft As Long, ByVal newtop As Long)
+    Friend Sub RaiseResized(ByVal xcontrol As Control, ByVal newwidth As Long, ByVal newheight As Long, ByVal changepos As Boolean, ByVal newleft As Long, ByVal newtop As Long)
         RaiseEvent xResized(xcontrol, newwidth, newheight, changepos, newleft, newtop)
     End Sub
 
-    Friend Sub xxa_xtoolbox(ByVal xcontrol As Control, ByVal Key As String)
+    Friend Sub RaiseToolboxClicked(ByVal xcontrol As Control, ByVal Key As String)
         RaiseEvent xToolBox_Clicked(xcontrol, Key)
     End Sub
  

@@ -156,7 +156,7 @@ Friend Class sizer
                             myparent.refcontrol.Top = (s_offset.Y + sizepoint.Y)
                         End If
                         adjustsizer()
-                        myparent.myparent.xxa_xMoved(myparent.refcontrol, myparent.refcontrol.Left, myparent.refcontrol.Top)
+                        myparent.myparent.RaiseMoved(myparent.refcontrol, myparent.refcontrol.Left, myparent.refcontrol.Top)
                         myparent.a_controlmoved = True
 
                     Case sizemode.s_right
@@ -252,7 +252,7 @@ Friend Class sizer
                 End If
                 adjustsizer()
 
-                myparent.myparent.xxa_xResized(myparent.refcontrol, s_offset.X, s_offset.Y, changeleft Or changetop, myparent.refcontrol.Left, myparent.refcontrol.Top)
+                myparent.myparent.RaiseResized(myparent.refcontrol, s_offset.X, s_offset.Y, changeleft Or changetop, myparent.refcontrol.Left, myparent.refcontrol.Top)
                 myparent.a_controlmoved = True
                 ' When the overlay width is held at Toolbarwidth, its size may not change even
                 ' though the handles move, so ResizeRedraw alone would not repaint.
