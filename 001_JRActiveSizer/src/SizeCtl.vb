@@ -186,7 +186,6 @@ Public Class SizeCtl
             mytoolbox.Add(GetIcon("cut").ToBitmap, 16, "cut", "cut")
             mytoolbox.Add(GetIcon("paste").ToBitmap, 16, "paste", "paste")
             ActivateToolbox(mytoolbox)
-            mytoolbox = Nothing
         End Try
     End Sub
 
@@ -238,7 +237,6 @@ Public Class SizeCtl
 
         '
         xmytoolbox = tmptoolbox
-        tmptoolbox = New Toolbox
 
         For i = 0 To xmytoolbox.Picture.Length - 1
             AddHandler xmytoolbox.Picture(i).Click, AddressOf MultiEvent
@@ -318,12 +316,10 @@ Public Class SizeCtl
     Private Function GetIcon(ByVal IconName As String) As System.Drawing.Icon
         Dim thisassembly As System.Reflection.Assembly = _
             System.Reflection.Assembly.GetExecutingAssembly
-        Dim sTemp As String
-        sTemp = IconName
         ' ".ico" is appended unless the name already contains it in any letter case.
-        If InStr(sTemp.ToLower, ".ico") <= 0 Then sTemp += ".ico"
+        If InStr(IconName.ToLower, ".ico") <= 0 Then IconName += ".ico"
 
-        Dim strResName As String = AssemblyName() + sTemp
+        Dim strResName As String = AssemblyName() + IconName
         Dim content As System.IO.Stream = _
             thisassembly.GetManifestResourceStream(strResName)
         If Not (content Is Nothing) Then

@@ -94,8 +94,7 @@ Public Class Sizers
     Public Property [Style](ByVal SizeableControl As Control) As StyleSettings
         Get
             Try
-                Dim mystyle As StyleSettings = CType(m_controls(SizeableControl.Name).Style, StyleSettings)
-                Return mystyle
+                Return CType(m_controls(SizeableControl.Name).Style, StyleSettings)
             Catch ex As Exception
                 ' StyleSettings is a structure, so this yields an all-zero value, not a null
                 ' reference.
@@ -192,11 +191,9 @@ Public Class Sizers
     End Sub
 
     Public Function RefreshStyle(ByVal NewStyle As StyleSettings, ByVal SizeableControl As Control) As Boolean
-        Dim mycontrol As Control
-
         Dim ret As Boolean = False
         Try
-            mycontrol = CType(m_controls(SizeableControl.Name).RefreshStyle(NewStyle), Control)
+            m_controls(SizeableControl.Name).RefreshStyle(NewStyle)
 
             ret = True
         Catch ex As Exception

@@ -109,10 +109,6 @@ Friend Class sizer
         Dim mousepos As System.Drawing.Point
         Dim changedx As Boolean
         Dim changedy As Boolean
-        Const maxwidthcount As Byte = 10
-        Dim maxwidth As Byte = maxwidthcount
-        Const maxheightcount As Byte = 10
-        Dim maxheight As Byte = maxheightcount
 
         mousepos.X = e.X
         mousepos.Y = e.Y
@@ -367,7 +363,6 @@ Friend Class sizer
 
     Private Sub Draw3DBorder(ByVal g As Graphics)
 
-        Dim dWidth As Integer = System.Drawing.Pens.White.Width
         Dim d As HatchBrush
         d = New HatchBrush(myparent.xmystyle.FillStyle, myparent.xmystyle.FillForeColor, myparent.xmystyle.FillBackColor)
         ' Only the handle frame below the toolbar strip is hatched.
