@@ -45,7 +45,7 @@ Public Module Defs
             ' A failed thumbnail, e.g. a Nothing image used as a spacer, is ignored; the item
             ' still takes Size pixels of width.
             Try
-                Picture(Picture.Length - 1).Image = Image.GetThumbnailImage(Size, Size, Nothing, CType(0, IntPtr))
+                Picture(Picture.Length - 1).Image = Image.GetThumbnailImage(Size, Size, Nothing, IntPtr.Zero)
             Catch ex As Exception
             End Try
             ' Items are laid out left to right; sizes 16, 8, 16 give Left 0, 16, 24 and a
@@ -84,7 +84,7 @@ Public Module Defs
             If Size > ToolbarSize Then ToolbarSize = Size
             Try
 
-                Picture.Image = Image.GetThumbnailImage(Size, Size, Nothing, CType(0, IntPtr))
+                Picture.Image = Image.GetThumbnailImage(Size, Size, Nothing, IntPtr.Zero)
             Catch ex As Exception
             End Try
             Picture.Left = CInt(Toolbarwidth)
