@@ -320,7 +320,7 @@ Friend Class sizer
         Dim _x As Single = 0
         Dim _y As Single = 0
         ' The hatch fill goes first so the markers are drawn on top of it.
-        Draw3DBorder(e.Graphics)
+        DrawHatchFill(e.Graphics)
         d = New SolidBrush(myparent.xmystyle.ToolbarBackColor)
         If myparent.xmystyle.ShowToolbox Then
             e.Graphics.FillRectangle(d, 0, 0, Me.Width, myparent.mytoolbarsize)
@@ -361,7 +361,7 @@ Friend Class sizer
 
     End Sub
 
-    Private Sub Draw3DBorder(ByVal g As Graphics)
+    Private Sub DrawHatchFill(ByVal g As Graphics)
 
         Dim d As HatchBrush
         d = New HatchBrush(myparent.xmystyle.FillStyle, myparent.xmystyle.FillForeColor, myparent.xmystyle.FillBackColor)
