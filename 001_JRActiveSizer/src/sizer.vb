@@ -1,5 +1,4 @@
 Imports System.Drawing.Drawing2D
-Imports JRActiveSizer.sizer
 
 
 Friend Class sizer
