@@ -23,8 +23,8 @@ Public Class Form1
     Private Sub reg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If onlycheckbox1.Checked = True Then
             ActiveSizer.RegControl(Me.CheckBox1)
-            ' CheckBox1 is registered without StyleSettings, so it gets the sizer's defaults, not
-            ' the hatch and snap settings below.
+            ' CheckBox1 is registered without StyleSettings, so it gets the style last given to
+            ' RegControl, here the hatch and snap settings below from an earlier Add.
             Exit Sub
         End If
         'add all controls to the active sizer
