@@ -28,12 +28,9 @@ Public Class SizeCtl
                         refcontrol.Enabled = False
                     End If
                     CreateStandardToolbox()
+                    ' The sizer places itself: MarkerSize beyond each side, at least as wide as
+                    ' the toolbar.
                     xsizer = New sizer(Me)
-                    ' The frame reaches MarkerSize beyond each side, e.g. MarkerSize 5 on a
-                    ' control at Left 100 and Width 80 gives Left 95 and Width 90, unless the
-                    ' sizer widened it to a wider toolbar.
-                    xsizer.Left = CInt(refcontrol.Left - xmystyle.MarkerSize)
-                    xsizer.Width = Math.Max(CInt(refcontrol.Width + xmystyle.MarkerSize * 2), xsizer.Width)
 
                     refcontrol.Parent.Controls.Add(xsizer)
                     'marker anzeigen

@@ -17,7 +17,6 @@ Public Class Sizers
     Private mystyle As StyleSettings
 
     Public Sub New()
-        If m_controls Is Nothing Then m_controls = New Collection()
         MsgBox("testversion")
     End Sub 
  
