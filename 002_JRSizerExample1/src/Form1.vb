@@ -187,7 +187,8 @@ Public Class Form1
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         If onlycheckbox1.Checked Then
             ' CheckBox1 has no marker to invert once it was removed from the list.
-            If ActiveSizer.SizeableControls(Me.CheckBox1) IsNot Nothing Then ActiveSizer.SizeableControls(Me.CheckBox1).Visible = Not ActiveSizer.SizeableControls(Me.CheckBox1).Visible
+            Dim checkbox1ctl As SizeCtl = ActiveSizer.SizeableControls(Me.CheckBox1)
+            If checkbox1ctl IsNot Nothing Then checkbox1ctl.Visible = Not checkbox1ctl.Visible
         Else
             'invert the marker visible state of each registered control
             Dim _sctrl As SizeCtl
